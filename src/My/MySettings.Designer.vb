@@ -43,4 +43,13 @@ Namespace My
             End Get
         End Property
     End Class
+    <Global.Microsoft.VisualBasic.HideModuleNameAttribute()> _
+    Friend Module MySettingsProperty
+
+        Friend ReadOnly Property Settings() As Global.AppTimer.My.MySettings
+            Get
+                Return Global.AppTimer.My.MySettings.Default
+            End Get
+        End Property
+    End Module
 End Namespace
