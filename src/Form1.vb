@@ -104,6 +104,7 @@ Public Class Form1
                 Next
                 Progs(NumOfProgs).Name = p.ProcessName
                 Progs(NumOfProgs).Ignore = True
+                Progs(NumOfProgs).LastSeen = DateTime.Now
                 NumOfProgs += 1
 Joel:
             Next
