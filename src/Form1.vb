@@ -558,9 +558,8 @@ A:      For i = 0 To (NumOfProgs - 2)
                 Next
 
 
-                ' The last entry is tested once more after the loop.
-                TimeCheck = TimeSpan.FromSeconds(Progs(NumOfProgs - 1).Time)
-                If TimeCheck.TotalMinutes < 3 Then
+                ' The last entry, if any is left, is tested once more after the loop.
+                If NumOfProgs > 0 AndAlso TimeSpan.FromSeconds(Progs(NumOfProgs - 1).Time).TotalMinutes < 3 Then
                     NumOfProgs -= 1
                 End If
 
