@@ -1,6 +1,4 @@
 Public Class FirstRunTests
-    Private ReadOnly Self As String = Process.GetCurrentProcess().ProcessName
-
     <Fact>
     Public Sub FirstRunWelcomesAndIgnoresEveryRunningProgram()
         Using f = Start(Nothing)

@@ -7,6 +7,8 @@
 Friend Module Harness
     Public ReadOnly DataFile As String = IO.Path.Combine(Application.StartupPath, "AppTimes.lorlenor")
     Public ReadOnly Boxes As New List(Of String)
+    ''' <summary>This test process's own name, as Form1 records it.</summary>
+    Public ReadOnly Self As String = Process.GetCurrentProcess().ProcessName
 
     ''' <summary>A last-seen time that lists as Active however long the test takes to load.</summary>
     Public ReadOnly Property Soon As String

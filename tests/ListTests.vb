@@ -7,7 +7,7 @@ Public Class ListTests
             Using f = Start({"sleep,10,False," & Soon})
                 Tick(f)
                 Assert.Contains("sleep|11 Secs|Active", Rows(f))
-                Assert.Contains(Process.GetCurrentProcess().ProcessName & "||Active", Rows(f))
+                Assert.Contains(Self & "||Active", Rows(f))
             End Using
         Finally
             For Each sleeper In sleepers

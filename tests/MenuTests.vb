@@ -57,7 +57,7 @@ Public Class MenuTests
             Answering(DialogResult.OK, AddressOf f.CM_DeleteAll5.PerformClick)
             Assert.Empty(Rows(f))
             Tick(f)
-            Assert.Contains(Process.GetCurrentProcess().ProcessName & "||Active", Rows(f))
+            Assert.Contains(Self & "||Active", Rows(f))
         End Using
     End Sub
 
