@@ -167,7 +167,8 @@ Joel:
                         End If
                     End If 'checks list of processes for the click program it checks.
                 Next
-                ' New process found stuff stays here.
+                ' New process found stuff stays here; with all 257 slots used, the name is not added.
+                If NumOfProgs > UBound(Progs) Then GoTo NewProcess
                 Progs(NumOfProgs).Name = p.ProcessName
                 ' A name not yet in the list is added as monitored; Time is not set here.
                 Progs(NumOfProgs).Ignore = False 'assume monitoring.
@@ -550,7 +551,7 @@ A:      For i = 0 To (NumOfProgs - 2)
                                 Progs(J).Name = Progs(J + 1).Name
                                 Progs(J).Time = Progs(J + 1).Time
                             Next
-                            ' Step back so the entry just moved into slot i is tested too.
+                                ' Step back so the entry just moved into slot i is tested too.
                             i -= 1
                             NumOfProgs -= 1
                         End If

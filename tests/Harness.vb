@@ -54,6 +54,11 @@ Friend Module Harness
         Raise(f, "Button1_Click", EventArgs.Empty, button)
     End Sub
 
+    ''' <summary>The lines, then ignored entries of 3 minutes until all 257 slots of Form1's list are used.</summary>
+    Public Function Full(ParamArray lines As String()) As String()
+        Return lines.Concat(Enumerable.Range(lines.Length, 257 - lines.Length).Select(Function(n) "zz" & n & ",180,True," & Soon)).ToArray()
+    End Function
+
     Public Sub Tick(f As Form1)
         Raise(f, "Timer_One_Second_Tick", EventArgs.Empty)
     End Sub

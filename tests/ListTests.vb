@@ -9,6 +9,12 @@ Public Class ListTests
                 Assert.Contains("sleep|11 Secs|Active", Rows(f))
                 Assert.Contains(Self & "||Active", Rows(f))
             End Using
+            ' With every slot used, new names are left out and the listed ones still count.
+            Using f = Start(Full(Self & ",10,False," & Soon))
+                Tick(f)
+                Tick(f)
+                Assert.Equal({Self & "|12 Secs|Active"}, Rows(f))
+            End Using
         Finally
             For Each sleeper In sleepers
                 sleeper.Kill()
