@@ -507,14 +507,15 @@ A:      For i = 0 To (NumOfProgs - 2)
                 For i = 0 To (NumOfProgs - 1)
                     If SpecificProg = Progs(i).Name Then
                         ' Later entries shift down one by copying fields, so each slot keeps its
-                        ' own Proggy object.
-                        For J = i To (NumOfProgs - 1)
+                        ' own Proggy object; the freed last slot gets a blank one.
+                        For J = i To (NumOfProgs - 2)
                             Progs(J).Checked = Progs(J + 1).Checked
                             Progs(J).Ignore = Progs(J + 1).Ignore
                             Progs(J).LastSeen = Progs(J + 1).LastSeen
                             Progs(J).Name = Progs(J + 1).Name
                             Progs(J).Time = Progs(J + 1).Time
                         Next
+                        Progs(NumOfProgs - 1) = New Proggy
                         NumOfProgs = NumOfProgs - 1
                         ListShit()
                         Exit For
@@ -544,14 +545,15 @@ A:      For i = 0 To (NumOfProgs - 2)
                         ' The For bound was fixed when the loop began, so after deletions i can
                         ' run past the shrunken count; this skips those slots.
                         If i < NumOfProgs Then
-                            For J = i To (NumOfProgs - 1)
+                            For J = i To (NumOfProgs - 2)
                                 Progs(J).Checked = Progs(J + 1).Checked
                                 Progs(J).Ignore = Progs(J + 1).Ignore
                                 Progs(J).LastSeen = Progs(J + 1).LastSeen
                                 Progs(J).Name = Progs(J + 1).Name
                                 Progs(J).Time = Progs(J + 1).Time
                             Next
-                                ' Step back so the entry just moved into slot i is tested too.
+                            Progs(NumOfProgs - 1) = New Proggy
+                            ' Step back so the entry just moved into slot i is tested too.
                             i -= 1
                             NumOfProgs -= 1
                         End If

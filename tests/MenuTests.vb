@@ -29,6 +29,14 @@ Public Class MenuTests
             Answering(DialogResult.OK, AddressOf f.CM_Delete.PerformClick)
             Assert.Equal({"zz2|3 Mins|Active"}, Rows(f))
         End Using
+        ' Deleting from a full list frees the last slot, and a name new on the next tick starts at zero there.
+        Using f = Start(Full("zz1,100,False," & Soon, "zz2,200,False," & Soon))
+            SelectRow(f, 0)
+            Answering(DialogResult.OK, AddressOf f.CM_Delete.PerformClick)
+            Tick(f)
+            Assert.Equal("zz2|3 Mins|Active", Rows(f)(0))
+            Assert.EndsWith("||Active", Rows(f)(1))
+        End Using
     End Sub
 
     <Fact>
@@ -58,6 +66,12 @@ Public Class MenuTests
             Assert.Empty(Rows(f))
             Tick(f)
             Assert.Contains(Self & "||Active", Rows(f))
+        End Using
+        Using f = Start(Full("zz1,179,False," & Soon))
+            SelectRow(f, 0)
+            Answering(DialogResult.OK, AddressOf f.CM_DeleteAll5.PerformClick)
+            Tick(f)
+            Assert.EndsWith("||Active", Rows(f).Single())
         End Using
     End Sub
 
