@@ -46,7 +46,7 @@ Public Class Form1
         Me.Text = "Veds Application Timer v" & Application.ProductVersion
 
         ' All 257 slots (0 to 256) are created up front; loading and scanning fill existing slots.
-        For i = 0 To 256
+        For i = 0 To UBound(Progs)
             Progs(i) = New Proggy
         Next
         CheckStartup()
@@ -477,8 +477,7 @@ A:      For i = 0 To (NumOfProgs - 2)
         If ListView1.SelectedItems.Count > 0 Then
             SpecificProg = ListView1.FocusedItem.Text
             Result = MsgBox("Confirm to Reset the Timer of " + SpecificProg, MsgBoxStyle.OkCancel, "Confirm Reset")
-            ' 1 is MsgBoxResult.Ok.
-            If Result = 1 Then
+            If Result = MsgBoxResult.Ok Then
                 For i = 0 To (NumOfProgs - 1)
                     If SpecificProg = Progs(i).Name Then
                         Progs(i).Time = 0
@@ -503,7 +502,7 @@ A:      For i = 0 To (NumOfProgs - 2)
         If ListView1.SelectedItems.Count > 0 Then
             SpecificProg = ListView1.FocusedItem.Text
             Result = MsgBox("Confirm to Delete " + SpecificProg, MsgBoxStyle.OkCancel, "Confirm Delete")
-            If Result = 1 Then
+            If Result = MsgBoxResult.Ok Then
                 For i = 0 To (NumOfProgs - 1)
                     If SpecificProg = Progs(i).Name Then
                         ' Later entries shift down one by copying fields, so each slot keeps its
@@ -538,7 +537,7 @@ A:      For i = 0 To (NumOfProgs - 2)
         ' A selection is required here even though every entry is tested.
         If ListView1.SelectedItems.Count > 0 Then
             Result = MsgBox("Confirm to Delete all under 3 minutes." + Environment.NewLine + "Likely to be installers/updaters.", MsgBoxStyle.OkCancel, "Confirm Delete")
-            If Result = 1 Then
+            If Result = MsgBoxResult.Ok Then
                 For i = 0 To NumOfProgs - 1
                     TimeCheck = TimeSpan.FromSeconds(Progs(i).Time)
                     If TimeCheck.TotalMinutes < 3 Then
