@@ -93,7 +93,6 @@ Public Class Form1
         'It's a bit harsh, but cha.
         Dim p As System.Diagnostics.Process
         Dim i As Integer
-        Dim ex As String
 
         Try
             ' Each running process name is added once, as ignored; repeated names are skipped by
@@ -108,8 +107,7 @@ Public Class Form1
                 NumOfProgs += 1
 Joel:
             Next
-        Catch ex2 As Exception
-            ex = ex2.Message
+        Catch ex As Exception
         End Try
     End Sub
 
@@ -139,7 +137,6 @@ Joel:
         ' This local Plc hides the field of the same name.
         Dim Plc As Integer
         Dim i As Integer
-        Dim exception As String
 
         'One of the biggies.
 
@@ -188,7 +185,6 @@ NewProcess:
                 Progs(i).Checked = False
             Next
         Catch ex As Exception
-            exception = ex.Message
         Finally
             ' Finally clears Updating and refreshes the list even if the scan throws, so a failed
             ' scan does not leave later ticks skipped.
@@ -321,7 +317,6 @@ NewProcess:
             ' column.
             ListView1.Columns(0).Width = ListView1.ClientSize.Width - 14 - 243 - 4
         Catch ex As Exception
-            Dim Guam As String = ex.Message
         End Try
     End Sub
 
@@ -337,7 +332,7 @@ NewProcess:
 
     Private Sub SortByNames()
         Updating = True
-        Dim Temporary As New Proggy
+        Dim Temporary As Proggy
         Dim i As Integer
         For i = 0 To (NumOfProgs - 2)
 ' The label sits inside the loop, so after a swap i steps back one and the earlier pair is
@@ -360,7 +355,7 @@ A:
 
     Private Sub SortByRunTime()
         Updating = True
-        Dim Temporary As New Proggy
+        Dim Temporary As Proggy
         Dim i As Integer
 ' GoTo A jumps above the For, so after a swap the scan restarts at index 0 and the decrement of i
 ' has no lasting effect. Order is largest Time first.
@@ -382,7 +377,7 @@ A:      For i = 0 To (NumOfProgs - 2)
 
     Private Sub SortByLastSeen()
         Updating = True
-        Dim Temporary As New Proggy
+        Dim Temporary As Proggy
         Dim i As Integer
 ' Same restart from index 0 as SortByRunTime, with the most recent LastSeen first; LastSeen is
 ' parsed on every comparison.
@@ -403,7 +398,6 @@ A:      For i = 0 To (NumOfProgs - 2)
 
     Private Sub ListView1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView1.SelectedIndexChanged
         Dim itm As ListViewItem
-        Dim wargh As String
         Try
             If ListView1.SelectedItems.Count > 0 Then
                 For Each itm In ListView1.SelectedItems
@@ -424,7 +418,6 @@ A:      For i = 0 To (NumOfProgs - 2)
                 CM_Delete.Text = "Delete " + ListView1.FocusedItem.Text
             End If
         Catch ex As Exception
-            wargh = ex.Message
         End Try
 
     End Sub
@@ -605,7 +598,6 @@ A:      For i = 0 To (NumOfProgs - 2)
                 My.Computer.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run", True).DeleteValue(Application.ProductName)
             End If
         Catch ex As Exception
-            Dim ahewg As String = ex.Message
         End Try
     End Sub
 
@@ -638,7 +630,6 @@ A:      For i = 0 To (NumOfProgs - 2)
                 CMS_Loadup.Checked = True
             End If
         Catch ex As Exception
-            Dim ahewg As String = ex.Message
         End Try
     End Sub
 
