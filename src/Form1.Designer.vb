@@ -30,7 +30,7 @@ Partial Class Form1
         Me.CM_IE = New System.Windows.Forms.ToolStripMenuItem()
         Me.CM_ResetTimer = New System.Windows.Forms.ToolStripMenuItem()
         Me.CM_Delete = New System.Windows.Forms.ToolStripMenuItem()
-        Me.CM_DeleteAll5 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.CM_DeleteAll3 = New System.Windows.Forms.ToolStripMenuItem()
         Me.NotifyIcon1 = New System.Windows.Forms.NotifyIcon(Me.components)
         Me.ContextMenuStrip1 = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.CMS_Loadup = New System.Windows.Forms.ToolStripMenuItem()
@@ -55,8 +55,8 @@ Partial Class Form1
         'CMS1
         '
         Me.CMS1.BackColor = System.Drawing.SystemColors.Control
-        Me.CMS1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.CM_IP, Me.CM_IE, Me.CM_ResetTimer, Me.CM_Delete, Me.CM_DeleteAll5})
-        Me.CMS1.Name = "ContextMenuStrip1"
+        Me.CMS1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.CM_IP, Me.CM_IE, Me.CM_ResetTimer, Me.CM_Delete, Me.CM_DeleteAll3})
+        Me.CMS1.Name = "CMS1"
         Me.CMS1.ShowImageMargin = False
         Me.CMS1.ShowItemToolTips = False
         Me.CMS1.Size = New System.Drawing.Size(204, 114)
@@ -85,11 +85,11 @@ Partial Class Form1
         Me.CM_Delete.Size = New System.Drawing.Size(203, 22)
         Me.CM_Delete.Text = "Select a Program..."
         '
-        'CM_DeleteAll5
+        'CM_DeleteAll3
         '
-        Me.CM_DeleteAll5.Name = "CM_DeleteAll5"
-        Me.CM_DeleteAll5.Size = New System.Drawing.Size(203, 22)
-        Me.CM_DeleteAll5.Text = "Delete all Under 3 Minutes"
+        Me.CM_DeleteAll3.Name = "CM_DeleteAll3"
+        Me.CM_DeleteAll3.Size = New System.Drawing.Size(203, 22)
+        Me.CM_DeleteAll3.Text = "Delete all Under 3 Minutes"
         '
         'NotifyIcon1
         '
@@ -236,7 +236,7 @@ Partial Class Form1
     Friend WithEvents Timer1 As System.Windows.Forms.Timer
     Friend WithEvents CM_ResetTimer As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents CM_Delete As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents CM_DeleteAll5 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CM_DeleteAll3 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents Cname As System.Windows.Forms.ColumnHeader
     Friend WithEvents CRuntime As System.Windows.Forms.ColumnHeader
     Friend WithEvents CLast As System.Windows.Forms.ColumnHeader

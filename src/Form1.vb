@@ -521,7 +521,7 @@ A:      For i = 0 To (NumOfProgs - 2)
         Updating = False
     End Sub
 
-    Private Sub CM_DeleteAll3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CM_DeleteAll5.Click
+    Private Sub CM_DeleteAll3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CM_DeleteAll3.Click
         Dim i As Integer
         Dim Result As MsgBoxResult
         Dim J As Integer

@@ -42,7 +42,7 @@ Public Class MenuTests
     <Fact>
     Public Sub WithNoRowSelectedTheMenuAsksForOneAndChangesNothing()
         Using f = Start({"zz1,100,False," & Soon})
-            For Each item In {f.CM_IP, f.CM_ResetTimer, f.CM_Delete, f.CM_DeleteAll5}
+            For Each item In {f.CM_IP, f.CM_ResetTimer, f.CM_Delete, f.CM_DeleteAll3}
                 Answering(DialogResult.OK, AddressOf item.PerformClick)
             Next
             Assert.Equal(Enumerable.Repeat("Please select a program first.", 4), Boxes)
@@ -55,21 +55,21 @@ Public Class MenuTests
     Public Sub DeleteAllUnderThreeMinutes()
         Using f = Start({"zz1,179,False," & Soon, "zz2,0,True," & Soon, "zz3,180,False," & Soon, "zz4,500,True," & Soon, "zz5,10,False," & Soon})
             SelectRow(f, 0)
-            Answering(DialogResult.OK, AddressOf f.CM_DeleteAll5.PerformClick)
+            Answering(DialogResult.OK, AddressOf f.CM_DeleteAll3.PerformClick)
             Assert.Equal({"zz3"}, Names(f))
             ShowView(f, f.Button2)
             Assert.Equal({"zz4"}, Names(f))
         End Using
         Using f = Start({"zz1,179,False," & Soon, "zz2,0,True," & Soon})
             SelectRow(f, 0)
-            Answering(DialogResult.OK, AddressOf f.CM_DeleteAll5.PerformClick)
+            Answering(DialogResult.OK, AddressOf f.CM_DeleteAll3.PerformClick)
             Assert.Empty(Rows(f))
             Tick(f)
             Assert.Contains(Self & "||Active", Rows(f))
         End Using
         Using f = Start(Full("zz1,179,False," & Soon))
             SelectRow(f, 0)
-            Answering(DialogResult.OK, AddressOf f.CM_DeleteAll5.PerformClick)
+            Answering(DialogResult.OK, AddressOf f.CM_DeleteAll3.PerformClick)
             Tick(f)
             Assert.EndsWith("||Active", Rows(f).Single())
         End Using
