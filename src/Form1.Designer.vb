@@ -34,7 +34,7 @@ Partial Class Form1
         Me.NotifyIcon1 = New System.Windows.Forms.NotifyIcon(Me.components)
         Me.ContextMenuStrip1 = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.CMS_Loadup = New System.Windows.Forms.ToolStripMenuItem()
-        Me.RestartDUMbToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RestartAppTimerToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ExitProgramNotRecommendedToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
         Me.Button2 = New System.Windows.Forms.Button()
@@ -100,7 +100,7 @@ Partial Class Form1
         '
         'ContextMenuStrip1
         '
-        Me.ContextMenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.CMS_Loadup, Me.RestartDUMbToolStripMenuItem, Me.ExitProgramNotRecommendedToolStripMenuItem})
+        Me.ContextMenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.CMS_Loadup, Me.RestartAppTimerToolStripMenuItem, Me.ExitProgramNotRecommendedToolStripMenuItem})
         Me.ContextMenuStrip1.Name = "ContextMenuStrip1"
         Me.ContextMenuStrip1.ShowCheckMargin = True
         Me.ContextMenuStrip1.ShowImageMargin = False
@@ -114,11 +114,11 @@ Partial Class Form1
         Me.CMS_Loadup.Size = New System.Drawing.Size(277, 22)
         Me.CMS_Loadup.Text = "Load on Startup"
         '
-        'RestartDUMbToolStripMenuItem
+        'RestartAppTimerToolStripMenuItem
         '
-        Me.RestartDUMbToolStripMenuItem.Name = "RestartDUMbToolStripMenuItem"
-        Me.RestartDUMbToolStripMenuItem.Size = New System.Drawing.Size(277, 22)
-        Me.RestartDUMbToolStripMenuItem.Text = "Restart AppTimer"
+        Me.RestartAppTimerToolStripMenuItem.Name = "RestartAppTimerToolStripMenuItem"
+        Me.RestartAppTimerToolStripMenuItem.Size = New System.Drawing.Size(277, 22)
+        Me.RestartAppTimerToolStripMenuItem.Text = "Restart AppTimer"
         '
         'ExitProgramNotRecommendedToolStripMenuItem
         '
@@ -230,7 +230,7 @@ Partial Class Form1
     Friend WithEvents CM_IE As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents NotifyIcon1 As System.Windows.Forms.NotifyIcon
     Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
-    Friend WithEvents RestartDUMbToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RestartAppTimerToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ExitProgramNotRecommendedToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents CMS_Loadup As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents Timer1 As System.Windows.Forms.Timer

@@ -566,7 +566,7 @@ A:      For i = 0 To (NumOfProgs - 2)
         Updating = False
     End Sub
 
-    Private Sub NotifyIcon1_MouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles NotifyIcon1.MouseDown
+    Private Sub NotifyIcon1_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles NotifyIcon1.MouseDown
 
         If e.Button = Windows.Forms.MouseButtons.Left Then
             ' Showing tracks visibility because Hide leaves WindowState unchanged.
@@ -609,7 +609,7 @@ A:      For i = 0 To (NumOfProgs - 2)
         Application.Exit()
     End Sub
 
-    Private Sub RestartDUMbToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RestartDUMbToolStripMenuItem.Click
+    Private Sub RestartAppTimerToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RestartAppTimerToolStripMenuItem.Click
         ' ExitNow lets FormClosing save and close without a prompt.
         ExitNow = True
         Saveum()

@@ -31,12 +31,12 @@ Public Class FirstRunTests
             Tick(f)
             Dim click As New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)
             ' A second welcome box would be answered here and counted.
-            Answering(DialogResult.OK, Sub() Raise(f, "NotifyIcon1_MouseClick", click))
+            Answering(DialogResult.OK, Sub() Raise(f, "NotifyIcon1_MouseDown", click))
             Assert.True(f.Visible)
             Assert.Single(Boxes)
             ShowView(f, f.Button2)
             Assert.Contains(Self & "|1 Sec|Active", Rows(f))
-            Raise(f, "NotifyIcon1_MouseClick", click)
+            Raise(f, "NotifyIcon1_MouseDown", click)
             Assert.False(f.Visible)
         End Using
     End Sub
