@@ -56,26 +56,26 @@ Public Class Form1
 
     Private Sub Loadum()
         Dim ReadFrom() As String
-        Dim Moo() As String
+        Dim Fields() As String
         Dim i As Integer
 
         Try
             ReadFrom = System.IO.File.ReadAllLines(Application.StartupPath & DS & "AppTimes.lorlenor")
             NumOfProgs = ReadFrom.Length
             For i = 0 To NumOfProgs - 1
-                Moo = Split(ReadFrom(i), ",")
+                Fields = Split(ReadFrom(i), ",")
                 ' A three-field line has no LastSeen, so the entry is treated as seen at load
                 ' time; Saveum always writes four fields.
-                If Moo.Length = 3 Then
-                    Progs(i).Name = Moo(0)
-                    Progs(i).Time = Moo(1)
-                    Progs(i).Ignore = Moo(2)
+                If Fields.Length = 3 Then
+                    Progs(i).Name = Fields(0)
+                    Progs(i).Time = Fields(1)
+                    Progs(i).Ignore = Fields(2)
                     Progs(i).LastSeen = DateTime.Now
                 Else
-                    Progs(i).Name = Moo(0)
-                    Progs(i).Time = Moo(1)
-                    Progs(i).Ignore = Moo(2)
-                    Progs(i).LastSeen = Moo(3)
+                    Progs(i).Name = Fields(0)
+                    Progs(i).Time = Fields(1)
+                    Progs(i).Ignore = Fields(2)
+                    Progs(i).LastSeen = Fields(3)
                 End If
             Next
         Catch ex As Exception
@@ -99,13 +99,13 @@ Public Class Form1
             ' the inner loop.
             For Each p In System.Diagnostics.Process.GetProcesses
                 For i = 0 To NumOfProgs - 1
-                    If p.ProcessName = Progs(i).Name Then GoTo Joel
+                    If p.ProcessName = Progs(i).Name Then GoTo NewProcess
                 Next
                 Progs(NumOfProgs).Name = p.ProcessName
                 Progs(NumOfProgs).Ignore = True
                 Progs(NumOfProgs).LastSeen = DateTime.Now
                 NumOfProgs += 1
-Joel:
+NewProcess:
             Next
         Catch ex As Exception
         End Try
@@ -194,24 +194,24 @@ NewProcess:
     End Sub
 
     Private Sub ListShit()
-        Dim Hee As Integer
-        Dim ManageUp As Integer
+        Dim TopIndex As Integer
+        Dim SelectedIndex As Integer
         Dim Plc As Integer
         Dim a As TimeSpan
         Dim p As TimeSpan
         Try
             'The other big one.
-            ManageUp = -1
+            SelectedIndex = -1
 
-            Dim WorkingList As ListViewItem
+            Dim Row As ListViewItem
 
             ListView1.BeginUpdate()
             If ListView1.Items.Count > 0 Then
                 ' The top row and selection are kept by index across Clear, so a refresh neither
                 ' scrolls nor drops the selection. They are restored by position, not by name.
-                Hee = ListView1.TopItem.Index ' #makessolidtopitems
+                TopIndex = ListView1.TopItem.Index ' #makessolidtopitems
                 If ListView1.SelectedItems.Count > 0 Then
-                    ManageUp = ListView1.FocusedItem.Index
+                    SelectedIndex = ListView1.FocusedItem.Index
                 End If
             End If
 
@@ -250,17 +250,17 @@ NewProcess:
 
 
                     'append the runtime.append the last sen.
-                    WorkingList = New ListViewItem(Progs(Plc).Name)
-                    WorkingList.SubItems.Add(Tabbit)
+                    Row = New ListViewItem(Progs(Plc).Name)
+                    Row.SubItems.Add(Tabbit)
                     ' An entry seen within the last 2 s, so counted on this tick or the one
                     ' before, shows as Active.
                     If DateTime.Parse(Progs(Plc).LastSeen) > DateTime.Now.AddSeconds(-2) Then
-                        WorkingList.SubItems.Add("Active")
+                        Row.SubItems.Add("Active")
                     Else
-                        WorkingList.SubItems.Add(Progs(Plc).LastSeen)
+                        Row.SubItems.Add(Progs(Plc).LastSeen)
                     End If
 
-                    ListView1.Items.Add(WorkingList)
+                    ListView1.Items.Add(Row)
 
                     ' Tabbit is a field, so it must be cleared after each row or the text piles
                     ' up.
@@ -289,15 +289,15 @@ NewProcess:
 
 
                     'append the runtime.append the last sen.
-                    WorkingList = New ListViewItem(Progs(Plc).Name)
-                    WorkingList.SubItems.Add(Tabbit)
+                    Row = New ListViewItem(Progs(Plc).Name)
+                    Row.SubItems.Add(Tabbit)
                     If DateTime.Parse(Progs(Plc).LastSeen) > DateTime.Now.AddSeconds(-2) Then
-                        WorkingList.SubItems.Add("Active")
+                        Row.SubItems.Add("Active")
                     Else
-                        WorkingList.SubItems.Add(Progs(Plc).LastSeen)
+                        Row.SubItems.Add(Progs(Plc).LastSeen)
                     End If
 
-                    ListView1.Items.Add(WorkingList)
+                    ListView1.Items.Add(Row)
 
                     Tabbit = Nothing
                 End If
@@ -306,11 +306,11 @@ NewProcess:
             Next
             ListView1.EndUpdate()
 
-            If Hee < ListView1.Items.Count Then
-                ListView1.TopItem = ListView1.Items(Hee)
+            If TopIndex < ListView1.Items.Count Then
+                ListView1.TopItem = ListView1.Items(TopIndex)
             End If
-            If ManageUp < ListView1.Items.Count And ManageUp > -1 Then
-                ListView1.Items(ManageUp).Selected = True
+            If SelectedIndex < ListView1.Items.Count And SelectedIndex > -1 Then
+                ListView1.Items(SelectedIndex).Selected = True
             End If
 
             ' For example, a client width of 400 leaves 400 - 14 - 243 - 4 = 139 for the name
@@ -665,8 +665,8 @@ A:      For i = 0 To (NumOfProgs - 2)
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Try
-            Dim abc = New About
-            abc.Show()
+            Dim AboutForm = New About
+            AboutForm.Show()
         Catch ex As Exception
 
         End Try
